@@ -1237,12 +1237,13 @@ Public Class GARVEVEL_APP
 
                             ' -10000 is the start value and marks that no landing row was found.
                             ' The OK-only box always leads to the last row of the range being used
-                            ' as end position.
+                            ' as end position and end time.
                             If x_end_value = -10000 Then
                                 If MsgBox("GARVEVEL_APP WAS UNABLE TO DETECT THE END POSITION" & vbNewLine & _
                                        "AND WILL USE THE LAST AVAILABLE POSITION" & vbNewLine & _
                                        "IF THIS IS INCORRECT SET START AND END POSITION ", vbExclamation, "MESSAGE") = vbOK Then
                                     x_end_position = x_max
+                                    x_end_value = CDbl(dt.Rows(x_max).Item(1))
                                 End If
                             End If
                         Else
@@ -1605,7 +1606,7 @@ Public Class GARVEVEL_APP
                 apply_button = 1
 
                 ' One request is sent per record, 8192 in all. On the 8192nd pass, command 9 is
-                ' sent and the sub returns before waiting, so 8191 answers are awaited.
+                ' sent and the loop ends before waiting, so 8191 answers are awaited.
                 For i = 0 To 8191 Step 1
                     DataReceived = 0
 
@@ -1626,7 +1627,7 @@ Public Class GARVEVEL_APP
                         Button_Open.Enabled = True
                         Button_Plot.Enabled = True
                         Button_Apply.Enabled = True
-                        Exit Sub
+                        Exit For
                     End If
 
                     ' This waits for PortDataReceived to set DataReceived. DoEvents keeps the form
@@ -1873,7 +1874,7 @@ Public Class GARVEVEL_APP
         g.CopyFromScreen(Me.Location.X, Me.Location.Y, 0, 0, Me.Size, CopyPixelOperation.SourceCopy)
         ' The file name is built from date parts without zero padding and written to the current
         ' directory. Two captures in the same second use the same name.
-        bmp.Save((Directory.GetCurrentDirectory() & "\LED_ALTIMETER_" & Now.Year & "_" & Now.Month & "_" & Now.Day & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second & ".jpg"), Imaging.ImageFormat.Jpeg)
+        bmp.Save(Path.Combine(Directory.GetCurrentDirectory(), "LED_ALTIMETER_" & Now.Year & "_" & Now.Month & "_" & Now.Day & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second & ".jpg"), Imaging.ImageFormat.Jpeg)
 
         Process.Start("explorer.exe", Directory.GetCurrentDirectory())
     End Sub
