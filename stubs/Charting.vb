@@ -264,7 +264,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                     g.DrawLine(If(major, Pens.Gray, Pens.LightGray), plot.Left, y, plot.Right, y)
                 End If
                 If major AndAlso area.AxisY.LabelStyle.Enabled Then
-                    Dim label As String = Math.Round(value, 2).ToString()
+                    Dim label As String = Math.Round(value, 6).ToString()
                     g.DrawString(label, Font, Brushes.Black, plot.Left - g.MeasureString(label, Font).Width, y - Font.Height / 2)
                 End If
                 value += stepY / 2

@@ -87,9 +87,10 @@ Public Class PlotTests
                    Dim boxes As CheckBox() = {form.CheckBox_X_MagorGrid, form.CheckBox_X_MinorGrid, form.CheckBox_Y_MagorGrid, form.CheckBox_Y_MinorGrid}
                    Dim grids As Func(Of ChartArea, Grid)() = {Function(a) a.AxisX.MajorGrid, Function(a) a.AxisX.MinorGrid, Function(a) a.AxisY.MajorGrid, Function(a) a.AxisY.MinorGrid}
                    For i As Integer = 0 To 3
+                       Dim grid As Func(Of ChartArea, Grid) = grids(i)
                        For Each wanted As Boolean In {True, False}
                            Ui.Click(boxes(i))
-                           Assert.Equal({wanted, wanted, wanted}, form.Chart1.ChartAreas.Select(Function(a) grids(i)(a).Enabled))
+                           Assert.Equal({wanted, wanted, wanted}, form.Chart1.ChartAreas.Select(Function(a) grid(a).Enabled))
                        Next
                    Next
 
