@@ -6,32 +6,24 @@ Imports System.ComponentModel
 Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
     <Flags()> Public Enum AreaAlignmentOrientations
-        None = 0
         Vertical = 1
         Horizontal = 2
     End Enum
 
     Public Enum Docking
-        Top
-        Right
         Bottom
-        Left
     End Enum
 
     Public Enum SeriesChartType
         FastLine
     End Enum
 
-    <Flags()> Public Enum ScrollBarButtonStyles
-        None = 0
-        SmallScroll = 1
-        ResetZoom = 2
-        All = 3
+    Public Enum ScrollBarButtonStyles
+        All
     End Enum
 
     Public Enum IntervalAutoMode
         FixedCount
-        VariableCount
     End Enum
 
     Public Class ChartNamedElement

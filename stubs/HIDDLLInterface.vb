@@ -33,6 +33,7 @@ Public Module HIDDLLInterface
     Public Sub ConnectToHID(ByVal form As Object)
         Host = form
         Plugged = False
+        Reports.Clear()
         Watcher = New Timer With {.Interval = 1000, .Enabled = True}
         Watcher_Tick(Nothing, EventArgs.Empty)
     End Sub

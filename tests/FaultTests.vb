@@ -4,6 +4,9 @@ Public Class FaultTests
     Sub ImgSavesThePictureInTheCurrentFolder()
         Ui.Run(Sub()
                    Dim form As GARVEVEL_APP = Ui.OpenForm()
+                   ' The whole window on the screen: under X, CopyFromScreen throws for a part off it.
+                   form.Location = Point.Empty
+                   Ui.Pump(100)
                    form.Button_Image.PerformClick()
                    Dim picture As String = Directory.GetFiles(Directory.GetCurrentDirectory(), "LED_ALTIMETER_*.jpg").Single()
                    Using image As Image = Image.FromFile(picture)
