@@ -1,9 +1,5 @@
 Public Class DeviceTests
 
-    Private Shared Function OutputRows(ByVal form As GARVEVEL_APP) As String()
-        Return form.TextBox_Output.Lines.Where(Function(l) l <> "").ToArray()
-    End Function
-
     <Fact>
     Sub TheButtonFollowsThePlugAndConnectsOnlyWithEmptyBoxes()
         Ui.Run(Sub()
@@ -34,23 +30,23 @@ Public Class DeviceTests
                    Dim form As GARVEVEL_APP = Ui.OpenForm()
                    form.RadioButton_Real_Time.Checked = True
                    form.Button_Apply.PerformClick()
-                   Ui.PumpUntil(Function() OutputRows(form).Length = 1)
+                   Ui.PumpUntil(Function() Ui.OutputRows(form).Length = 1)
                    Assert.StartsWith("NOW;101.3;PCON;PCON;", form.TextBox_Input.Text)
-                   Ui.PumpUntil(Function() OutputRows(form).Length = 2, 7)
+                   Ui.PumpUntil(Function() Ui.OutputRows(form).Length = 2, 7)
 
                    ' NOW in the time field: the wall clock is shown and speed takes the fixed 5 s step.
-                   Dim rows As String()() = OutputRows(form).Select(Function(l) l.Split(";"c)).ToArray()
+                   Dim rows As String()() = Ui.OutputRows(form).Select(Function(l) l.Split(";"c)).ToArray()
                    Assert.Equal({"0", "101.3", "0", "0"}, {rows(0)(0), rows(0)(2), rows(0)(3), rows(0)(4)})
                    Assert.Equal({"1", "100.3", "84.47", "8.45"}, {rows(1)(0), rows(1)(2), rows(1)(3), rows(1)(4)})
                    Assert.Matches("^\d\d:\d\d:\d\d$", rows(1)(1))
-                   Assert.Equal(OutputRows(form), File.ReadAllLines("temp.log").Skip(1))
+                   Assert.Equal(Ui.OutputRows(form), File.ReadAllLines("temp.log").Skip(1))
 
                    form.Button_Apply.PerformClick()
                    Assert.Equal("APPLY", form.Button_Apply.Text)
                    Assert.False(form.Timer1.Enabled)
                    form.Button_Apply.PerformClick()
-                   Ui.PumpUntil(Function() OutputRows(form).Length = 3)
-                   Assert.Equal("101.3", OutputRows(form)(2).Split(";"c)(2))
+                   Ui.PumpUntil(Function() Ui.OutputRows(form).Length = 3)
+                   Assert.Equal("101.3", Ui.OutputRows(form)(2).Split(";"c)(2))
                    form.Button_Apply.PerformClick()
                End Sub)
     End Sub
@@ -63,7 +59,7 @@ Public Class DeviceTests
                    form.RadioButton_DL_Data.Checked = True
                    form.Button_Apply.PerformClick()
 
-                   Dim rows As String() = OutputRows(form)
+                   Dim rows As String() = Ui.OutputRows(form)
                    Assert.Equal(8191, rows.Length)
                    Assert.Equal({"0;0;101.3;0;0;", "1;0.5;100.3;84.47;84.47;", "2;1;100.3;20;3;", "3;0;0;0;0;"}, rows.Take(4))
                    Assert.StartsWith("8190;", rows.Last())
@@ -84,7 +80,7 @@ Public Class DeviceTests
                    form.Button_Apply.PerformClick()
                    Ui.Pump(300)
                    Assert.Equal("INPUT AND/OR OUTPUT NOT EMPTY", Ui.Said.Last())
-                   Assert.Single(OutputRows(form))
+                   Assert.Single(Ui.OutputRows(form))
                End Sub)
     End Sub
 
@@ -141,7 +137,7 @@ Public Class DeviceTests
                    form.TextBox_Kraw.Text = "1.002"
                    form.TextBox_Araw.Text = "0.5"
                    Ui.OpenRows(form, {"5;0;100;PCON;PCON;", "6;0.5;99;PCON;PCON;", "7;1.0;99;250;7;"})
-                   Assert.Equal({"0;0;100.7;0;0;", "1;0.5;99.7;84.97;84.97;", "2;1.0;99.7;250;7;"}, OutputRows(form))
+                   Assert.Equal({"0;0;100.7;0;0;", "1;0.5;99.7;84.97;84.97;", "2;1.0;99.7;250;7;"}, Ui.OutputRows(form))
                End Sub)
     End Sub
 

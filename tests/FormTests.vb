@@ -40,7 +40,7 @@ Public Class FormTests
                    Assert.Equal({"", ""}, {form.TextBox_Input.Text, form.TextBox_Output.Text})
                    Ui.AnswerNext("Open", saved)
                    form.Button_Open.PerformClick()
-                   Assert.Equal(rows, form.TextBox_Output.Lines.Where(Function(l) l <> ""))
+                   Assert.Equal(rows, Ui.OutputRows(form))
                End Sub)
     End Sub
 

@@ -125,6 +125,11 @@ Module Ui
             End Function)
     End Function
 
+    ''' <summary>The rows in the output box.</summary>
+    Function OutputRows(ByVal form As GARVEVEL_APP) As String()
+        Return form.TextBox_Output.Lines.Where(Function(l) l <> "").ToArray()
+    End Function
+
     ''' <summary>The visible result labels, R1 to R12, in order.</summary>
     Function Results(ByVal form As GARVEVEL_APP) As String
         Return String.Join(" ", From i In Enumerable.Range(1, 12)
