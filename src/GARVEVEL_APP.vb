@@ -534,10 +534,11 @@ Public Class GARVEVEL_APP
 
     Private Sub TextBox_Output_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_Output.TextChanged
 
-        ' Live plotting runs only in real-time mode, with one channel box ticked and after PLOT
-        ' has set realtime = 1. All three series get the new point on every sample, not just the
-        ' visible one, so switching channel shows the whole run since PLOT.
-        If RadioButton_Real_Time.Checked = True And (CheckBox_Altitude.Checked = True Or CheckBox_Pressure.Checked = True Or CheckBox_Speed.Checked = True) And realtime = 1 Then
+        ' Live plotting runs only in real-time mode, with one channel box ticked, after PLOT has
+        ' set realtime = 1 and while dt has a row to draw (Clear empties dt before the box). All
+        ' three series get the new point on every sample, not just the visible one, so switching
+        ' channel shows the whole run since PLOT.
+        If RadioButton_Real_Time.Checked = True And (CheckBox_Altitude.Checked = True Or CheckBox_Pressure.Checked = True Or CheckBox_Speed.Checked = True) And realtime = 1 And dt.Rows.Count > 0 Then
 
             'CH2 PRESSURE SECTION
             If TextBox_Ymin.Text <> "" Then
@@ -867,8 +868,9 @@ Public Class GARVEVEL_APP
         If CheckBox_Pressure.Checked = True And RadioButton_Off_Line.Checked = True Then
 
             ' Xmin and Xmax are row indices, not times. Xmin is only raised to 0 and Xmax only
-            ' lowered to the last row, and reversed values are swapped. CInt rounds a decimal
-            ' entry to the nearest even whole number on a tie, so 2.5 gives 2.
+            ' lowered to the last row, and reversed values are swapped; the swapped range is kept
+            ' inside the rows too, as with no rows or an Xmin past the last row. CInt rounds a
+            ' decimal entry to the nearest even whole number on a tie, so 2.5 gives 2.
             If TextBox_Xmin.Text <> "" Then
                 If CDbl(TextBox_Xmin.Text) < 0 Then
                     x_min = 0
@@ -893,6 +895,8 @@ Public Class GARVEVEL_APP
                 x_min = x_max
                 x_max = i
             End If
+            x_min = Math.Max(x_min, 0)
+            x_max = Math.Min(x_max, dt.Rows.Count - 1)
 
             CH2_y_avg_abs = 0.0
             CH2_y_max_abs = -1000000000.0
@@ -1043,6 +1047,8 @@ Public Class GARVEVEL_APP
                         x_min = x_max
                         x_max = i
                     End If
+                    x_min = Math.Max(x_min, 0)
+                    x_max = Math.Min(x_max, dt.Rows.Count - 1)
 
                     CH3_y_avg_abs = 0.0
                     CH3_y_max_abs = -1000000000.0
@@ -1355,15 +1361,17 @@ Public Class GARVEVEL_APP
                     If TextBox_Ymin.Text <> "" Then
                         CH3_y_min_abs = CDbl(TextBox_Ymin.Text)
                     Else
-                        ' By default the axis runs from 0 to the relative apogee plus 0.5%. For
-                        ' 150.3 m the top is 151.05 and the interval is 30.21.
+                        ' By default the axis runs from 0 to the apogee plus 0.5%. The points are
+                        ' absolute altitudes, so the top is the relative apogee plus the launch
+                        ' altitude: 150.3 m above 2.1 m gives 152.4 + 0.762 = 153.16, with an
+                        ' interval of 30.63.
                         CH3_y_min_abs = 0
                     End If
 
                     If TextBox_Ymax.Text <> "" Then
                         CH3_y_max_abs = CDbl(TextBox_Ymax.Text)
                     Else
-                        CH3_y_max_abs = alt_max
+                        CH3_y_max_abs = alt_max + y_basic_altitude
                         CH3_y_max_abs = CH3_y_max_abs + CH3_y_max_abs * 0.005
                     End If
 
@@ -1444,6 +1452,8 @@ Public Class GARVEVEL_APP
                         x_min = x_max
                         x_max = i
                     End If
+                    x_min = Math.Max(x_min, 0)
+                    x_max = Math.Min(x_max, dt.Rows.Count - 1)
 
                     CH4_y_avg_abs = 0.0
                     CH4_y_max_abs = -1000000000.0

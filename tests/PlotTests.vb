@@ -29,6 +29,15 @@ Public Class PlotTests
                    Assert.Equal({"PRESSURE"}, Shown(form))
                    Assert.Equal({99.8, 101.3, 0.3}, Limits(form.Chart1.ChartAreas("PRESSURE")))
                    Assert.Equal("P=100.8 KPa Pmin=100.3 KPa Pmax=100.8 KPa", Ui.Results(form))
+
+                   ' CLEAR while the live plot runs.
+                   form.Button_Apply.PerformClick()
+                   Ui.PumpUntil(Function() Ui.OutputRows(form).Length = 4)
+                   form.Button_Plot.PerformClick()
+                   Ui.AnswerNext("Yes")
+                   form.Button_Clear_Input_output.PerformClick()
+                   Assert.Equal({"", ""}, {form.TextBox_Input.Text, form.TextBox_Output.Text})
+                   form.Button_Apply.PerformClick()
                End Sub)
     End Sub
 
@@ -68,14 +77,15 @@ Public Class PlotTests
     Sub FlightAnalysisFindsLaunchApogeeAndLanding()
         Ui.Run(Sub()
                    Dim form As GARVEVEL_APP = Ui.OpenForm()
-                   Ui.OpenRows(form, Ui.Flight(40))
+                   Ui.OpenRows(form, Ui.Flight(40, 20))
                    form.CheckBox_Altitude.Checked = True
                    form.Button_Plot.PerformClick()
-                   Assert.Equal("ALmax=150 m Tasc=6 sec Tdes=24.5 sec Xsp=10 ALvma=12.5 m Vasc=25 m/sec Vdes=6.12 m/sec Xep=71 " &
+                   Assert.Equal("ALmax=150 m Tasc=6 sec Tdes=24.5 sec Xsp=10 ALvma=32.5 m Vasc=25 m/sec Vdes=6.12 m/sec Xep=71 " &
                                 "Tvma=0.5 sec Vmas=25 m/sec Vmde=6 m/sec", Ui.Results(form))
-                   ' Bound from one row before launch to three after landing: rows 9 to 74.
+                   ' Bound from one row before launch to three after landing: rows 9 to 74. The
+                   ' axis reaches over the apogee, 170 m: 150 m above a launch at 20 m.
                    Assert.Equal(66, form.Chart1.Series("ALTITUDE").Points.Count)
-                   Assert.Equal({0, 150.75, 30.15}, Limits(form.Chart1.ChartAreas("ALTITUDE")))
+                   Assert.Equal({0, 170.85, 34.17}, Limits(form.Chart1.ChartAreas("ALTITUDE")))
                    Assert.Equal({"ALTITUDE"}, Shown(form))
                End Sub)
     End Sub
@@ -140,6 +150,12 @@ Public Class PlotTests
                    form.TextBox_Xmax.Text = "1"
                    form.Button_Plot.PerformClick()
                    Assert.Equal("Pavg=101.33 KPa Pmin=101 KPa Pmax=102 KPa", Ui.Results(form))
+
+                   ' An Xmin past the last row, swapped with the clamped Xmax, stops at the last row.
+                   form.TextBox_Xmin.Text = "9"
+                   form.TextBox_Xmax.Text = ""
+                   form.Button_Plot.PerformClick()
+                   Assert.Equal("Pavg=101 KPa Pmin=101 KPa Pmax=101 KPa", Ui.Results(form))
                End Sub)
     End Sub
 

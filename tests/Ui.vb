@@ -116,12 +116,12 @@ Module Ui
     End Sub
 
     ''' <summary>A made flight in 0.5 s rows: 5 s flat, up 150 m in 6 s, then down at 6 m/s to the ground and flat.</summary>
-    Function Flight(ByVal seconds As Double) As IEnumerable(Of String)
+    Function Flight(ByVal seconds As Double, Optional ByVal ground As Double = 0) As IEnumerable(Of String)
         Return Enumerable.Range(0, CInt(seconds * 2) + 1).Select(
             Function(row)
                 Dim t As Double = row / 2
                 Dim altitude As Double = If(t <= 5, 0, If(t <= 11, (t - 5) * 25, Math.Max(0, 150 - (t - 11) * 6)))
-                Return String.Format(CultureInfo.InvariantCulture, "{0};{1};101.3;{2};0;", row, t, altitude)
+                Return String.Format(CultureInfo.InvariantCulture, "{0};{1};101.3;{2};0;", row, t, ground + altitude)
             End Function)
     End Function
 
