@@ -1641,9 +1641,23 @@ Public Class GARVEVEL_APP
                     End If
 
                     ' This waits for PortDataReceived to set DataReceived. DoEvents keeps the form
-                    ' handling events meanwhile, and there is no time limit.
+                    ' handling events meanwhile. With no answer in 5 s, as when the device is
+                    ' unplugged, command 9 is sent and the download ends as failed.
+                    Dim wait_end As Date = Now.AddSeconds(5)
                     While DataReceived <> 1
                         Application.DoEvents()
+                        If Now > wait_end Then
+                            BufferOut(1) = &H9
+                            HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
+                            Button_Save.Enabled = True
+                            Button_Open.Enabled = True
+                            Button_Plot.Enabled = True
+                            Button_Apply.Enabled = True
+                            apply_button = 0
+                            ProgressBar1.Value = 0
+                            Label_Status.Text = "DL FAILED"
+                            Exit Sub
+                        End If
                     End While
 
                     ' 8100 / 81 = 100, so the bar reaches 100% after 8100 records and is then held

@@ -43,10 +43,12 @@ Public Module HIDDLLInterface
         Watcher = Nothing
     End Sub
 
-    ''' <summary>Tells the form of a device that came or went, as the DLL's notices would.</summary>
+    ''' <summary>Tells the form of a device that came or went, as the DLL's notices would. A device
+    ''' plugged in starts again from its first record.</summary>
     Private Sub Watcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watcher.Tick
         If DeviceThere() = Plugged Then Exit Sub
         Plugged = Not Plugged
+        NextRecord = 0
         If Plugged Then Host.OnPlugged(DeviceHandle) Else Host.OnUnplugged(DeviceHandle)
         Host.OnChanged()
     End Sub

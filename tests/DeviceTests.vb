@@ -127,6 +127,15 @@ Public Class DeviceTests
                    Ui.Pump(300)
                    Assert.Equal("", form.TextBox_Output.Text)
                    form.Button_Apply.PerformClick()
+
+                   ' A download without answers ends after 5 s; past 15 s the test gives up.
+                   Dim giveUp As New Timer With {.Interval = 15000, .Enabled = True}
+                   AddHandler giveUp.Tick, Sub() Throw New TimeoutException("the download still waits")
+                   form.RadioButton_DL_Data.Checked = True
+                   form.Button_Apply.PerformClick()
+                   giveUp.Dispose()
+                   Assert.Equal("DL FAILED", form.Label_Status.Text)
+                   Assert.True(form.Button_Apply.Enabled And form.Button_Plot.Enabled)
                End Sub)
     End Sub
 
