@@ -1835,7 +1835,7 @@ Public Class GARVEVEL_APP
             End If
         End If
 
-        Dim sr As StreamReader
+        Dim sr As StreamReader = Nothing
         OpenFileDialog1.Title = "Please Select a File"
 
         OpenFileDialog1.InitialDirectory = Directory.GetCurrentDirectory
@@ -1884,6 +1884,7 @@ Public Class GARVEVEL_APP
             End If
 
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
             MsgBox("CAN NOT OPEN THE FILE." & vbCrLf & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "ERROR")
         End Try
 
@@ -1899,6 +1900,8 @@ Public Class GARVEVEL_APP
         ' The file name is built from date parts without zero padding and written to the current
         ' directory. Two captures in the same second use the same name.
         bmp.Save(Path.Combine(Directory.GetCurrentDirectory(), "LED_ALTIMETER_" & Now.Year & "_" & Now.Month & "_" & Now.Day & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second & ".jpg"), Imaging.ImageFormat.Jpeg)
+        g.Dispose()
+        bmp.Dispose()
 
         Process.Start("explorer.exe", Directory.GetCurrentDirectory())
     End Sub
