@@ -1692,12 +1692,14 @@ Public Class GARVEVEL_APP
                 ProgressCounter = 0
                 ' 256 commands are sent 20 ms apart, about 5.1 s, while the UI thread sleeps.
                 ' Progress is count / 2 capped at 100, so the bar is full after 200 of the 256.
+                ' A command the device does not take, as when it is unplugged, fails the format.
+                Dim format_failed As Boolean = False
                 For i = 0 To 255 Step 1
                     Thread.Sleep(20)
 
                     BufferOut(0) = &H0
                     BufferOut(1) = &H3
-                    HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
+                    If Not HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0)) Then format_failed = True
 
                     ProgressCounter = ProgressCounter + 1
 
@@ -1713,7 +1715,7 @@ Public Class GARVEVEL_APP
                 Button_Apply.Enabled = True
 
                 ProgressBar1.Value = 0
-                Label_Status.Text = "FORMAT COMPLETE"
+                Label_Status.Text = If(format_failed, "FORMAT FAILED", "FORMAT COMPLETE")
 
             Else
                 If Button_Apply.Text = "STOP" Then

@@ -136,6 +136,11 @@ Public Class DeviceTests
                    giveUp.Dispose()
                    Assert.Equal("DL FAILED", form.Label_Status.Text)
                    Assert.True(form.Button_Apply.Enabled And form.Button_Plot.Enabled)
+
+                   form.RadioButton_Format.Checked = True
+                   Ui.AnswerNext("OK")
+                   form.Button_Apply.PerformClick()
+                   Assert.Equal("FORMAT FAILED", form.Label_Status.Text)
                End Sub)
     End Sub
 
