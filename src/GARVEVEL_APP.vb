@@ -144,7 +144,7 @@ Public Class GARVEVEL_APP
     Dim CH4_live_y_max_abs As Double
     Dim CH4_live_y_min_abs As Double
 
-    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub GARVEVEL_APP_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         'CODE TO MAKE SURE THAT ONLY ONE COPY OF THE APP IS RUNNING
         objMutex = New Mutex(False, "MyApplicationName") 'set unique name here  
         ' WaitOne(0) returns at once; False means another process already owns the named mutex,
@@ -223,7 +223,7 @@ Public Class GARVEVEL_APP
 
     End Sub
 
-    Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub GARVEVEL_APP_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         HIDDLLInterface.DisconnectFromHID()
     End Sub
 
@@ -429,7 +429,7 @@ Public Class GARVEVEL_APP
         End If
 
         ' The columns were added without a type, so every cell holds a string. Later comparisons
-        ' with Double values convert them back using the en-US culture set in Form1_Load.
+        ' with Double values convert them back using the en-US culture set in GARVEVEL_APP_Load.
         dt.Rows.Add(CH(0), CH(1), CH(2), CH(3), CH(4))
 
         ' Appending here raises TextBox_Output_TextChanged, which draws the live plot from the
@@ -1738,7 +1738,7 @@ Public Class GARVEVEL_APP
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Save.Click
+    Private Sub Button_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Save.Click
         ' Every header line starts with an apostrophe. Button_Open_Click skips such lines, so a
         ' saved file can be opened again.
         SaveString = _
