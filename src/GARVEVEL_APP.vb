@@ -345,15 +345,15 @@ Public Class GARVEVEL_APP
 
         If counter <> 0 Then
             If CH(1) <> "NOW" Then
-                ' Only a time that parses moves time_old and time_new. A time that fails to parse
-                ' leaves both as they were and also selects the fixed 5 s step.
+                ' A time that parses moves time_old and time_new on. A time that fails to parse
+                ' still copies time_new into time_old, keeps time_new and selects the fixed 5 s
+                ' step.
                 Try
                     time_old = time_new
                     time_interval_device = 0
                     time_new = Double.Parse(CH(1))
 
                 Catch ex As Exception
-                    CH(1) = CH(1)
                     time_interval_device = 1
                 End Try
             End If
@@ -883,12 +883,12 @@ Public Class GARVEVEL_APP
 
             If TextBox_Xmax.Text <> "" Then
                 If CDbl(TextBox_Xmax.Text) > dt.Rows.Count - 1 Then
-                    x_max = CInt(dt.Rows.Count - 1)
+                    x_max = dt.Rows.Count - 1
                 Else
                     x_max = CInt(TextBox_Xmax.Text)
                 End If
             Else
-                x_max = CInt(dt.Rows.Count - 1)
+                x_max = dt.Rows.Count - 1
             End If
             If x_min > x_max Then
                 i = x_min
@@ -1034,12 +1034,12 @@ Public Class GARVEVEL_APP
 
                     If TextBox_Xmax.Text <> "" Then
                         If CDbl(TextBox_Xmax.Text) > dt.Rows.Count - 1 Then
-                            x_max = CInt(dt.Rows.Count - 1)
+                            x_max = dt.Rows.Count - 1
                         Else
                             x_max = CInt(TextBox_Xmax.Text)
                         End If
                     Else
-                        x_max = CInt(dt.Rows.Count - 1)
+                        x_max = dt.Rows.Count - 1
                     End If
 
                     If x_min > x_max Then
@@ -1165,7 +1165,7 @@ Public Class GARVEVEL_APP
                     ' calls throw.
                     If TextBox_Xmin.Text = "" And TextBox_Xmax.Text = "" Then
                         x_min = 0
-                        x_max = CInt(dt.Rows.Count - 1)
+                        x_max = dt.Rows.Count - 1
 
                         v_min = 100000000000.0
                         v_max = -100000000000.0
@@ -1440,12 +1440,12 @@ Public Class GARVEVEL_APP
 
                     If TextBox_Xmax.Text <> "" Then
                         If CDbl(TextBox_Xmax.Text) > dt.Rows.Count - 1 Then
-                            x_max = CInt(dt.Rows.Count - 1)
+                            x_max = dt.Rows.Count - 1
                         Else
                             x_max = CInt(TextBox_Xmax.Text)
                         End If
                     Else
-                        x_max = CInt(dt.Rows.Count - 1)
+                        x_max = dt.Rows.Count - 1
                     End If
                     If x_min > x_max Then
                         i = x_min
